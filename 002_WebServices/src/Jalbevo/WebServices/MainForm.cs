@@ -50,7 +50,7 @@ namespace Jalbevo.WebServices {
 		private WhereIs.WhereIsProxy Service {
 			get {
 				// Each access builds a new proxy, so one flag lookup creates three of them.
-				return new WhereIs.WhereIsProxy(_userName, _accessKey);
+				return new WhereIs.WhereIsProxy(_userName, _accessKey, _url);
 			}
 		}
 
@@ -89,17 +89,17 @@ namespace Jalbevo.WebServices {
 				// Large is checked in the designer, so one of the two sizes is always chosen.
 				if (radioButtonLargeFlag.Checked) {
 					// lookup URL
-					url = Service.LookupFlag(WhereIs.FlagSize.Large, countryCode);
+					url = Service.LookupFlag(WhereIs.FlagSize.Large_25x15, countryCode);
 
 					// lookup file
-					pictureBoxFlag.Image = Service.LookupFlagImage(WhereIs.FlagSize.Large, countryCode);
+					pictureBoxFlag.Image = Service.LookupFlagImage(WhereIs.FlagSize.Large_25x15, countryCode);
 				}
 				else { 
 					// small size
-					url = Service.LookupFlag(WhereIs.FlagSize.Small, countryCode);
+					url = Service.LookupFlag(WhereIs.FlagSize.Small_18x12, countryCode);
 
 					// lookup file
-					pictureBoxFlag.Image = Service.LookupFlagImage(WhereIs.FlagSize.Small, countryCode);
+					pictureBoxFlag.Image = Service.LookupFlagImage(WhereIs.FlagSize.Small_18x12, countryCode);
 				}
 
 				// display
