@@ -52,7 +52,7 @@ namespace Jalbevo.WebServices.CSharpClient
         {
             get
             {
-                return new WhereIsProxy(_userName, _accessKey);
+                return new WhereIsProxy(_userName, _accessKey, _url);
             }
         }
 
@@ -430,13 +430,13 @@ namespace Jalbevo.WebServices.CSharpClient
 
                 if (radioButtonLargeFlag.Checked)
                 {
-                    flagUrl = Service.LookupFlag(FlagSize.large, catCode);
-                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.large, catCode);
+                    flagUrl = Service.LookupFlag(FlagSize.Large_25x15, catCode);
+                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large_25x15, catCode);
                 }
                 else
                 {
-                    flagUrl = Service.LookupFlag(FlagSize.small, catCode);
-                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.small, catCode);
+                    flagUrl = Service.LookupFlag(FlagSize.Small_18x12, catCode);
+                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, catCode);
                 }
                 
                 AppendLogText("Flag URL: " + flagUrl);
