@@ -69,7 +69,7 @@ namespace CppClient
 		/// </summary>
 		private Jalbevo.WebServices.WhereIs.WhereIsProxy Service()
 		{
-			return new Jalbevo.WebServices.WhereIs.WhereIsProxy(_userName, _accessKey);
+			return new Jalbevo.WebServices.WhereIs.WhereIsProxy(_userName, _accessKey, _url);
 		}
 
 		private void AppendLogText(string text)
