@@ -335,7 +335,7 @@ namespace Jalbevo.WebServices
 		/// The main entry point for the application.
 		/// </summary>
 		[STAThread]
-		public static void main(System.String[] args)
+		public static void Main(System.String[] args)
 		{
 			Application.Run(new MainForm());
 		}
@@ -343,7 +343,7 @@ namespace Jalbevo.WebServices
 		private Jalbevo.WebServices.WhereIs.WhereIsProxy Service()
 		{
 			// A new proxy is built for each lookup from the current user name and access key.
-			return new Jalbevo.WebServices.WhereIs.WhereIsProxy(_userName, _accessKey);
+			return new Jalbevo.WebServices.WhereIs.WhereIsProxy(_userName, _accessKey, _url);
 		}
 
 		public delegate void SetRichTextCallback(String text);
