@@ -35,7 +35,7 @@ Partial Public Class MainForm
 
 	Private ReadOnly Property [Service]() As WhereIsProxy
 		Get
-			Return New WhereIsProxy(_userName, _accessKey)
+			Return New WhereIsProxy(_userName, _accessKey, _url)
 		End Get
 	End Property
 
@@ -98,11 +98,11 @@ Partial Public Class MainForm
        Dim countryCode As String = Service.LookupCountry(textBoxLookupFlag.Text.Trim)
        Dim flagUrl As String
        If Me.radioButtonLargeFlag.Checked Then
-         flagUrl = Service.LookupFlag(FlagSize.Large, countryCode)
-         pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large, countryCode)
+         flagUrl = Service.LookupFlag(FlagSize.Large_25x15, countryCode)
+         pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large_25x15, countryCode)
        Else
-         flagUrl = Service.LookupFlag(FlagSize.Small, countryCode)
-         pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small, countryCode)
+         flagUrl = Service.LookupFlag(FlagSize.Small_18x12, countryCode)
+         pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, countryCode)
        End If
        AppendLogText("Flag URL: " & flagUrl)
      Catch exc As Exception

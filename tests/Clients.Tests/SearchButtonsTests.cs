@@ -37,6 +37,11 @@ namespace Clients.Tests {
 		}
 
 		[Fact]
+		public void EmptyAddressIsReported() {
+			Assert.Equal("Lookup Country Code\nValue cannot be null.\nParameter name: ip\n", Search("textBoxLookupCountry", "", "buttonLookupCountry"));
+		}
+
+		[Fact]
 		public void LookupCountries() {
 			Assert.Equal("Lookup Country Code\n8.8.8.8 = US\n81.2.69.160 = GB\n\n", Search("textBoxLookupCountries", "8.8.8.8\n81.2.69.160", "buttonLookupCountries"));
 		}
