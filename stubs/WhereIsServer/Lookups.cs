@@ -83,7 +83,7 @@ namespace WhereIsServer {
 				case "LookupFlag":
 					string size = Text(call, "size");
 					string code = Text(call, "countryCode");
-					if (!FlagSizes.ContainsKey(size) || !File.Exists(Flags + code.ToLowerInvariant() + ".png")) {
+					if (!FlagSizes.ContainsKey(size) || !File.Exists(FlagFile(code))) {
 						throw new Fault("No flag for country code '" + code + "' in size '" + size + "'");
 					}
 					writer.WriteString(site + "flags/" + size + "/" + code.ToUpperInvariant() + ".png");
@@ -178,11 +178,15 @@ namespace WhereIsServer {
 			writer.WriteElementString("areaCode", "0");
 		}
 
+		private static string FlagFile(string code) {
+			return Flags + code.ToLowerInvariant() + ".png";
+		}
+
 		// GET of a flag link: the Debian flag scaled to the size named in the link.
 		public void WriteFlag(string link, HttpListenerResponse response) {
 			string[] parts = link.Split('/');
 			Size size = FlagSizes[parts[0]];
-			using (Image flag = Image.FromFile(Flags + Path.GetFileNameWithoutExtension(parts[1]).ToLowerInvariant() + ".png"))
+			using (Image flag = Image.FromFile(FlagFile(Path.GetFileNameWithoutExtension(parts[1]))))
 			using (Bitmap scaled = new Bitmap(flag, size)) {
 				MemoryStream png = new MemoryStream();
 				scaled.Save(png, ImageFormat.Png);
