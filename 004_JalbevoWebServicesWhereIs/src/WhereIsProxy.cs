@@ -122,8 +122,13 @@ namespace Jalbevo.WebServices.WhereIs {
             Uri uri = new Uri(LookupFlag(size, countryCode));
             WebRequest req = System.Net.WebRequest.Create(uri);
             // The response body must be an image format that GDI+ can decode, or FromStream
-            // throws.
-            return System.Drawing.Image.FromStream(req.GetResponse().GetResponseStream());
+            // throws. The image keeps its own copy of the body, so the response can be closed.
+            using (WebResponse resp = req.GetResponse())
+            using (System.IO.Stream body = resp.GetResponseStream()) {
+                System.IO.MemoryStream copy = new System.IO.MemoryStream();
+                body.CopyTo(copy);
+                return System.Drawing.Image.FromStream(copy);
+            }
         }
               
         
