@@ -33,7 +33,9 @@ namespace Jalbevo.WebServices
 				System.String countryCode = this.Service().LookupCountry(this.textBoxLookupFlag.Text.Trim());
 				FlagSize size = this.radioButtonLargeFlag.Checked ? FlagSize.Large_25x15 : FlagSize.Small_18x12;
 				System.String flagUrl = this.Service().LookupFlag(size, countryCode);
+				System.Drawing.Image previous = this.pictureBoxFlag.Image;
 				this.pictureBoxFlag.Image = this.Service().LookupFlagImage(size, countryCode);
+				if (previous != null) previous.Dispose();
 				this.AppendLogText("Flag URL: " + flagUrl);
 			}
 			catch (System.Exception ex)

@@ -97,6 +97,7 @@ Partial Public Class MainForm
      Try
        Dim countryCode As String = Service.LookupCountry(textBoxLookupFlag.Text.Trim)
        Dim flagUrl As String
+       Dim previous As System.Drawing.Image = pictureBoxFlag.Image
        If Me.radioButtonLargeFlag.Checked Then
          flagUrl = Service.LookupFlag(FlagSize.Large_25x15, countryCode)
          pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large_25x15, countryCode)
@@ -104,6 +105,7 @@ Partial Public Class MainForm
          flagUrl = Service.LookupFlag(FlagSize.Small_18x12, countryCode)
          pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, countryCode)
        End If
+       If previous IsNot Nothing Then previous.Dispose()
        AppendLogText("Flag URL: " & flagUrl)
      Catch exc As Exception
        AppendLogText(exc.Message)

@@ -34,7 +34,9 @@ namespace CppClient
 				string countryCode = Service().LookupCountry(textBoxLookupFlag.Text.Trim());
 				FlagSize size = radioButtonLargeFlag.Checked ? FlagSize.Large_25x15 : FlagSize.Small_18x12;
 				string flagUrl = Service().LookupFlag(size, countryCode);
+				System.Drawing.Image previous = pictureBoxFlag.Image;
 				pictureBoxFlag.Image = Service().LookupFlagImage(size, countryCode);
+				if (previous != null) previous.Dispose();
 				AppendLogText("Flag URL: " + flagUrl);
 			}
 			catch (Exception ex)

@@ -86,6 +86,8 @@ namespace Jalbevo.WebServices {
 
 				// large size
 				string url;
+				// the flag shown so far is released once the new one replaces it
+				Image previous = pictureBoxFlag.Image;
 				// Large is checked in the designer, so one of the two sizes is always chosen.
 				if (radioButtonLargeFlag.Checked) {
 					// lookup URL
@@ -101,6 +103,7 @@ namespace Jalbevo.WebServices {
 					// lookup file
 					pictureBoxFlag.Image = Service.LookupFlagImage(WhereIs.FlagSize.Small_18x12, countryCode);
 				}
+				if (previous != null) previous.Dispose();
 
 				// display
 				AppendLogText("Flag URL: " + url);

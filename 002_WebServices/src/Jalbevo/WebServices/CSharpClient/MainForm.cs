@@ -427,6 +427,7 @@ namespace Jalbevo.WebServices.CSharpClient
                 // must pass the same size to keep them matching.
                 string catCode = Service.LookupCountry(textBoxLookupFlag.Text.Trim());
                 string flagUrl;
+                Image previous = pictureBoxFlag.Image;
 
                 if (radioButtonLargeFlag.Checked)
                 {
@@ -438,6 +439,7 @@ namespace Jalbevo.WebServices.CSharpClient
                     flagUrl = Service.LookupFlag(FlagSize.Small_18x12, catCode);
                     pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, catCode);
                 }
+                if (previous != null) previous.Dispose();
                 
                 AppendLogText("Flag URL: " + flagUrl);
             }
