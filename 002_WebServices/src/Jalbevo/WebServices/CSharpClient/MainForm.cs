@@ -425,19 +425,19 @@ namespace Jalbevo.WebServices.CSharpClient
             {
                 // The code is resolved once and shared by the URL and image lookups. Both branches
                 // must pass the same size to keep them matching.
-                string catCode = Service.LookupCountry(textBoxLookupFlag.Text.Trim());
+                string countryCode = Service.LookupCountry(textBoxLookupFlag.Text.Trim());
                 string flagUrl;
                 Image previous = pictureBoxFlag.Image;
 
                 if (radioButtonLargeFlag.Checked)
                 {
-                    flagUrl = Service.LookupFlag(FlagSize.Large_25x15, catCode);
-                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large_25x15, catCode);
+                    flagUrl = Service.LookupFlag(FlagSize.Large_25x15, countryCode);
+                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Large_25x15, countryCode);
                 }
                 else
                 {
-                    flagUrl = Service.LookupFlag(FlagSize.Small_18x12, catCode);
-                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, catCode);
+                    flagUrl = Service.LookupFlag(FlagSize.Small_18x12, countryCode);
+                    pictureBoxFlag.Image = Service.LookupFlagImage(FlagSize.Small_18x12, countryCode);
                 }
                 if (previous != null) previous.Dispose();
                 
