@@ -148,7 +148,7 @@ Partial Public Class MainForm
        Dim countryCodes As String() = Service.LookupCountries(Me.textBoxLookupCountries.Lines)
        Dim s As StringBuilder = New StringBuilder
        Dim index As Integer
-       For index = 0 To countryCodes.Length - 1 Step 1
+       For index = 0 To countryCodes.Length - 1
          s.Append(Me.textBoxLookupCountries.Lines(index) & " = " & countryCodes(index) & Environment.NewLine)
        Next
        AppendLogText(s.ToString)

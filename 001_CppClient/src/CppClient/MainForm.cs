@@ -79,9 +79,7 @@ namespace CppClient
 			if (richTextBoxLog.InvokeRequired)
 			{
 				SetRichTextCallback stcb = new SetRichTextCallback(AppendLogText);
-				object[] args = new object[1];
-				args[0] = text;
-				this.Invoke(stcb, args);
+				this.Invoke(stcb, new object[] { text });
 			}
 			else
 			{
