@@ -5,7 +5,7 @@ namespace Jalbevo.WebServices
 {
 	public partial class MainForm
 	{
-		private void buttonGetDBVersions_Click(System.Object sender, System.EventArgs e)
+		private void buttonGetDBVersions_Click(object sender, System.EventArgs e)
 		{
 			this.AppendLogText("List all available databases");
 			try
@@ -17,7 +17,7 @@ namespace Jalbevo.WebServices
 				}
 				foreach (DBVersion version in versions)
 				{
-					this.AppendLogText(System.String.Format("{0}, {1}", version.id, version.downloadDate.ToLongDateString()));
+					this.AppendLogText(string.Format("{0}, {1}", version.id, version.downloadDate.ToLongDateString()));
 				}
 			}
 			catch (System.Exception ex)
@@ -26,13 +26,13 @@ namespace Jalbevo.WebServices
 			}
 		}
 
-		private void buttonLookupFlag_Click(System.Object sender, System.EventArgs e)
+		private void buttonLookupFlag_Click(object sender, System.EventArgs e)
 		{
 			try
 			{
-				System.String countryCode = this.Service().LookupCountry(this.textBoxLookupFlag.Text.Trim());
+				string countryCode = this.Service().LookupCountry(this.textBoxLookupFlag.Text.Trim());
 				FlagSize size = this.radioButtonLargeFlag.Checked ? FlagSize.Large_25x15 : FlagSize.Small_18x12;
-				System.String flagUrl = this.Service().LookupFlag(size, countryCode);
+				string flagUrl = this.Service().LookupFlag(size, countryCode);
 				System.Drawing.Image previous = this.pictureBoxFlag.Image;
 				this.pictureBoxFlag.Image = this.Service().LookupFlagImage(size, countryCode);
 				if (previous != null) previous.Dispose();
@@ -44,7 +44,7 @@ namespace Jalbevo.WebServices
 			}
 		}
 
-		private void buttonLookupFullInfo_Click(System.Object sender, System.EventArgs e)
+		private void buttonLookupFullInfo_Click(object sender, System.EventArgs e)
 		{
 			this.AppendLogText("Lookup full info");
 			try
@@ -69,7 +69,7 @@ namespace Jalbevo.WebServices
 			}
 		}
 
-		private void buttonLookupCountry_Click(System.Object sender, System.EventArgs e)
+		private void buttonLookupCountry_Click(object sender, System.EventArgs e)
 		{
 			this.AppendLogText("Lookup Country Code");
 			try
@@ -82,13 +82,13 @@ namespace Jalbevo.WebServices
 			}
 		}
 
-		private void buttonLookupCountries_Click(System.Object sender, System.EventArgs e)
+		private void buttonLookupCountries_Click(object sender, System.EventArgs e)
 		{
 			this.AppendLogText("Lookup Country Code");
 			try
 			{
-				System.String[] ips = this.textBoxLookupCountries.Lines;
-				System.String[] codes = this.Service().LookupCountries(ips);
+				string[] ips = this.textBoxLookupCountries.Lines;
+				string[] codes = this.Service().LookupCountries(ips);
 				StringBuilder sb = new StringBuilder();
 				for (int i = 0; i < codes.Length; i++)
 				{

@@ -335,7 +335,7 @@ namespace Jalbevo.WebServices
 		/// The main entry point for the application.
 		/// </summary>
 		[STAThread]
-		public static void Main(System.String[] args)
+		public static void Main(string[] args)
 		{
 			Application.Run(new MainForm());
 		}
@@ -356,9 +356,9 @@ namespace Jalbevo.WebServices
 		{
 			if (this.richTextBoxLog.InvokeRequired)
 			{
-				SetRichTextCallback cb = new MainForm.SetRichTextCallback(AppendLogText);
+				SetRichTextCallback cb = new SetRichTextCallback(AppendLogText);
 				// On re-entry InvokeRequired is false, so the else branch runs on the UI thread.
-				this.Invoke(cb, new System.Object[] {text});
+				this.Invoke(cb, new object[] {text});
 			} 
 			else 
 			{
