@@ -5,7 +5,7 @@ using Jalbevo.WebServices.WhereIs;
 using Xunit;
 
 namespace Clients.Tests {
-	// The library (004) calls that no form makes.
+	// The library's calls that no form makes.
 	[Collection("StandIn")]
 	public class ProxyTests {
 		private readonly WhereIsProxy proxy = new WhereIsProxy("test", "YOUR_ACCESS_KEY", "http://webservices.example/WhereIs/WhereIs.asmx");

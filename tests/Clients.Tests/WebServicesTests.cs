@@ -4,7 +4,7 @@ using Jalbevo.WebServices;
 using Xunit;
 
 namespace Clients.Tests {
-	// Program WebServices (002): one operation radio button, the IP box, Search.
+	// Program WebServices: one operation radio button, the IP box, Search.
 	[Collection("StandIn")]
 	public class WebServicesTests {
 		private readonly MainForm form = new MainForm();

@@ -1,4 +1,4 @@
-' Program VBClient (005): one Search button for each job.
+' Program VBClient: one Search button for each job.
 <Collection("StandIn")>
 Public Class VBClientTests
 	Private ReadOnly form As New Global.VBClient.Jalbevo.WebServices.VBClient.MainForm()
